@@ -7,6 +7,8 @@ Imports System.Web.UI.WebControls
 
 Partial Class BL_BillingHomeMaster
     Inherits MasterPage
+    ' Page_Load is wired by Handles Me.Load; automatic event wiring would run it a second time.
+    Protected Overrides ReadOnly Property SupportAutoEvents As Boolean = False
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim ObjGenFunction As New GenFunction()
@@ -103,7 +105,7 @@ Partial Class BL_BillingHomeMaster
                 lblHospital.InnerText = dtMulti.Rows(0).Item("MultiHospitalName")
                 Dim perdiem As String = ""
                 ' Only DBNull parts are skipped here. With parts "A", "B", "" and "", the text is
-                ' "A, B, , ". Trim and TrimEnd(",") turn that into "A, B".
+                ' "A, B, , ". Trim and TrimEnd of commas and spaces turn that into "A, B".
                 If Not IsDBNull(dtMulti.Rows(0).Item("MultiAddress1")) Then
                     perdiem = dtMulti.Rows(0).Item("MultiAddress1")
                 End If
@@ -128,8 +130,9 @@ Partial Class BL_BillingHomeMaster
                         perdiem = dtMulti.Rows(0).Item("MultiAddress4")
                     End If
                 End If
-                Dim chrary(0) As Char
+                Dim chrary(1) As Char
                 chrary(0) = ","
+                chrary(1) = " "
                 lblHospitalAddress.InnerText = perdiem.Trim.TrimEnd(chrary)
             End If
         End If

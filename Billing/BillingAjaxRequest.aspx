@@ -1,0 +1,1 @@
+<%@ Page Inherits="BL_BillingAjaxRequest" AutoEventWireup="false" %>
