@@ -266,6 +266,7 @@ Partial Class BL_BillingHomeMaster
                     mystr.AppendLine("<li><a href='" & strUrll & "'  id='" & dr("MenuId") & "' data-index='" & counter & "'>" & Mid(dr("MenuName").ToString, 1, 38) & "</a></li>")
                     counter = counter + 1
                 Next
+                mystr.AppendLine("</ul>")
                 ' When no rows come back, the div keeps its markup content.
                 DivTopMenu.InnerHtml = mystr.ToString
             End If

@@ -32,6 +32,7 @@ Public Class MenuTests
         Dim Html As String = GetPage(SignIn())
         Assert.Contains("<li><a href='Summary.aspx?Module=BL'  id='30' data-index='0'>Collection Summary For The Whole Hospi</a></li>", Html)
         Assert.Contains("<li><a href='DayEnd.aspx?Mode=D&Module=BL'  id='31' data-index='1'>Day End</a></li>", Html)
+        Assert.Matches("<div id=""[^""]*DivTopMenu""><ul>\s*(<li>.*</li>\s*){2}</ul>\s*</div>", Html)
         Assert.DoesNotContain("Billing Home</a>", Html)
         ' Without entries the markup's default stays.
         Assert.Contains("<li><a href=""BillingHome.aspx?Module=BL"">Billing Home</a></li>", GetPage(SignIn("UserCode", "U2")))
