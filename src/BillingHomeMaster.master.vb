@@ -103,37 +103,37 @@ Partial Class BL_BillingHomeMaster
             ' With no matching row, both labels keep their markup content.
             If Not IsNothing(dtMulti) AndAlso dtMulti.Rows.Count > 0 Then
                 lblHospital.InnerText = dtMulti.Rows(0).Item("MultiHospitalName")
-                Dim perdiem As String = ""
+                Dim Address As String = ""
                 ' Only DBNull parts are skipped here. With parts "A", "B", "" and "", the text is
                 ' "A, B, , ". Trim and TrimEnd of commas and spaces turn that into "A, B".
                 If Not IsDBNull(dtMulti.Rows(0).Item("MultiAddress1")) Then
-                    perdiem = dtMulti.Rows(0).Item("MultiAddress1")
+                    Address = dtMulti.Rows(0).Item("MultiAddress1")
                 End If
                 If Not IsDBNull(dtMulti.Rows(0).Item("MultiAddress2")) Then
-                    If perdiem.Length > 0 Then
-                        perdiem = perdiem & ", " & dtMulti.Rows(0).Item("MultiAddress2")
+                    If Address.Length > 0 Then
+                        Address = Address & ", " & dtMulti.Rows(0).Item("MultiAddress2")
                     Else
-                        perdiem = dtMulti.Rows(0).Item("MultiAddress2")
+                        Address = dtMulti.Rows(0).Item("MultiAddress2")
                     End If
                 End If
                 If Not IsDBNull(dtMulti.Rows(0).Item("MultiAddress3")) Then
-                    If perdiem.Length > 0 Then
-                        perdiem = perdiem & ", " & dtMulti.Rows(0).Item("MultiAddress3")
+                    If Address.Length > 0 Then
+                        Address = Address & ", " & dtMulti.Rows(0).Item("MultiAddress3")
                     Else
-                        perdiem = dtMulti.Rows(0).Item("MultiAddress3")
+                        Address = dtMulti.Rows(0).Item("MultiAddress3")
                     End If
                 End If
                 If Not IsDBNull(dtMulti.Rows(0).Item("MultiAddress4")) Then
-                    If perdiem.Length > 0 Then
-                        perdiem = perdiem & ", " & dtMulti.Rows(0).Item("MultiAddress4")
+                    If Address.Length > 0 Then
+                        Address = Address & ", " & dtMulti.Rows(0).Item("MultiAddress4")
                     Else
-                        perdiem = dtMulti.Rows(0).Item("MultiAddress4")
+                        Address = dtMulti.Rows(0).Item("MultiAddress4")
                     End If
                 End If
                 Dim chrary(1) As Char
                 chrary(0) = ","
                 chrary(1) = " "
-                lblHospitalAddress.InnerText = perdiem.Trim.TrimEnd(chrary)
+                lblHospitalAddress.InnerText = Address.Trim.TrimEnd(chrary)
             End If
         End If
     End Sub
