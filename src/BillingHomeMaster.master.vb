@@ -143,7 +143,7 @@ Partial Class BL_BillingHomeMaster
         Dim dt As DataTable = New DataTable()
         Dim PreMenuGroupId As Integer
         Dim str As New System.Text.StringBuilder
-        Dim strUrll As String = ""
+        Dim strUrl As String = ""
         Dim ToolBarButtons As New List(Of ToolBarButton)
         Try
 
@@ -170,27 +170,27 @@ Partial Class BL_BillingHomeMaster
                     str.AppendLine("<label class='GroupTitle' for='ac-" & dr("MenuGroupId") & "'>" & dr("MenuGroup") & "</label>")
                     str.AppendLine("<article class='ac-medium'>")
                 End If
-                strUrll = dr("MenuUrl")
+                strUrl = dr("MenuUrl")
                 ' Picks the query separator. "Bill.aspx" becomes "Bill.aspx?Nsubmenuid=5", and
                 ' "Bill.aspx?x=1" becomes "Bill.aspx?x=1&Nsubmenuid=5".
                 If dr("MenuUrl").ToString.IndexOf("?") > -1 Then
-                    strUrll = dr("MenuUrl") & "&"
+                    strUrl = dr("MenuUrl") & "&"
                 Else
-                    strUrll = dr("MenuUrl") & "?"
+                    strUrl = dr("MenuUrl") & "?"
                 End If
-                strUrll = strUrll & "Nsubmenuid=" & dr("MenuId")
+                strUrl = strUrl & "Nsubmenuid=" & dr("MenuId")
                 ' Code is appended only for a positive ReportCode.
                 If dr("ReportCode") > 0 Then
-                    strUrll = strUrll & "&Code=" & dr("ReportCode")
+                    strUrl = strUrl & "&Code=" & dr("ReportCode")
                 End If
-                strUrll = strUrll & "&Submenuid=" & dr("MenuGroupId")
-                strUrll = strUrll & "&Module=" & dr("Module")
-                str.AppendLine("<div id='" & dr("MenuId") & "' data-url='" & strUrll & "' class='SMenu " & IIf(strUrll.ToLower.IndexOf("exturl") > 0, "ExtUrl", "") & "'>" & dr("MenuName") & "</div>")
+                strUrl = strUrl & "&Submenuid=" & dr("MenuGroupId")
+                strUrl = strUrl & "&Module=" & dr("Module")
+                str.AppendLine("<div id='" & dr("MenuId") & "' data-url='" & strUrl & "' class='SMenu " & IIf(strUrl.ToLower.IndexOf("exturl") > 0, "ExtUrl", "") & "'>" & dr("MenuName") & "</div>")
                 ' Toolbar buttons reuse the menu entry's full URL, id and name.
                 If dr("WMC_TOOLBUTTON") = "Y" Then
                     Dim ToolBarbtn As New ToolBarButton
                     ToolBarbtn.ButtonCaption = dr("MenuName")
-                    ToolBarbtn.ButtonUrl = strUrll
+                    ToolBarbtn.ButtonUrl = strUrl
                     ToolBarbtn.ButtonId = dr("MenuId")
                     ToolBarbtn.ButtonTooltip = dr("MenuName")
                     ToolBarButtons.Add(ToolBarbtn)
@@ -244,7 +244,7 @@ Partial Class BL_BillingHomeMaster
         Dim ObjMenuBl As New MenuBLL
         Dim dt As DataTable = New DataTable()
         Dim mystr As New System.Text.StringBuilder()
-        Dim strUrll As String = ""
+        Dim strUrl As String = ""
 
         Try
             dt = ObjMenuBl.GetUserMenuData(Session("HoCode"), Session("UserCode"), Session("UserName"), "BL", "S", "TM")
@@ -253,17 +253,17 @@ Partial Class BL_BillingHomeMaster
                 mystr.AppendLine("<ul>")
                 Dim counter As Integer = 0
                 For Each dr As DataRow In dt.Select
-                    strUrll = dr("MenuUrl")
+                    strUrl = dr("MenuUrl")
                     If dr("MenuUrl").ToString.IndexOf("?") > -1 Then
-                        strUrll = dr("MenuUrl") & "&"
+                        strUrl = dr("MenuUrl") & "&"
                     Else
-                        strUrll = dr("MenuUrl") & "?"
+                        strUrl = dr("MenuUrl") & "?"
                     End If
 
-                    strUrll = strUrll & "Module=" & dr("Module")
+                    strUrl = strUrl & "Module=" & dr("Module")
                     ' Names are cut to 38 characters. data-index numbers the items from 0 in row
                     ' order.
-                    mystr.AppendLine("<li><a href='" & strUrll & "'  id='" & dr("MenuId") & "' data-index='" & counter & "'>" & Mid(dr("MenuName").ToString, 1, 38) & "</a></li>")
+                    mystr.AppendLine("<li><a href='" & strUrl & "'  id='" & dr("MenuId") & "' data-index='" & counter & "'>" & Mid(dr("MenuName").ToString, 1, 38) & "</a></li>")
                     counter = counter + 1
                 Next
                 mystr.AppendLine("</ul>")
