@@ -15,7 +15,7 @@ Partial Class BL_BillingHomeMaster
         Try
 
             Dim tmpDt As New DataTable
-            Dim objde As New BillingBLL()
+            Dim ObjBillingBl As New BillingBLL()
             ObjGenFunction.CheckSession()
             If Not IsPostBack Then
                 ' Runs only on the first request. On postback the drop-down keeps its items
@@ -26,7 +26,7 @@ Partial Class BL_BillingHomeMaster
                 If hdnDocCode.Value.Trim.Length = 0 Then
                     hdnDocCode.Value = Session("DoCode")
                 End If
-                tmpDt = objde.GetBillSettingsDetails(Convert.ToString(Session("OutletCode")))
+                tmpDt = ObjBillingBl.GetBillSettingsDetails(Convert.ToString(Session("OutletCode")))
                 If tmpDt.Rows.Count > 0 Then
                     ' A DBNull setting is stored as "N". When no settings row exists, any earlier
                     ' SepCashColl value in the session stays as it was.
