@@ -50,13 +50,9 @@ Partial Class BL_BillingHomeMaster
 
     End Sub
     Private Sub FillHospitalInfo()
-        Dim objde As New DoctorBLL()
-        Dim objDeDTO As New DoctorDto()
         Dim objHosp As New HospitalBLL()
         Dim objHospdto As New HospitalDto()
         Dim objMultiHospBL As New MultiHospitalBLL
-        Dim objspecialitydto As New SpecialityDto
-        Dim objspecialityBL As New SpecialityBLL
         Dim ObjCriteria As New Criteria()
         ' Uses the first row of an unfiltered retrieve, so at least one hospital record must
         ' exist.

@@ -31,10 +31,4 @@ Namespace Cylaza.Mediware.CAS.Core
                                 "mh_address3 AS ""MultiAddress3"", mh_address4 AS ""MultiAddress4"" FROM multi_hospital" & ObjCriteria.WhereClause & " ORDER BY mh_code", ObjCriteria.Values)
         End Function
     End Class
-
-    Public Class DoctorBLL
-    End Class
-
-    Public Class SpecialityBLL
-    End Class
 End Namespace

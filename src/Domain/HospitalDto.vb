@@ -15,12 +15,6 @@ Namespace Cylaza.Mediware.CAS.Domain
         Public Property UserLoginValidityIntervel As Integer
     End Class
 
-    Public Class DoctorDto
-    End Class
-
-    Public Class SpecialityDto
-    End Class
-
     ''' <summary>
     ''' A button that the master page hands to the toolbar control.
     ''' </summary>
