@@ -217,8 +217,8 @@ Partial Class BL_BillingHomeMaster
         Dt = ObjHosp.GetHospital(Hocode)
         If Dt.Rows.Count > 0 Then
             DdlHospital.DataSource = Dt
-            DdlHospital.DataTextField = ("MHC_DESC")
-            DdlHospital.DataValueField = ("MH_CODE")
+            DdlHospital.DataTextField = "MHC_DESC"
+            DdlHospital.DataValueField = "MH_CODE"
             DdlHospital.DataBind()
             ' Inserted after DataBind, which replaces the bound items. Value "0" marks no
             ' selection.
